@@ -40,6 +40,20 @@ Partial Public Class frmMain
         End Try
     End Sub
 
+    Private Sub btnStart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Try
+            m_ctrlCamera = m_caoWS.AddController("camera", "CaoProv.Samples.Camera", "", "")
+            m_filePicture = m_ctrlCamera.AddFile("Picture", "")
+            m_varThreshold = m_ctrlCamera.AddVariable("Threshold", "")
+            m_varThreshold.Value = barThreshold.Value
+            btnStart.Enabled = False
+            btnStop.Enabled = True
+        Catch ex As Exception
+            MsgBox("プロバイダに接続できません" & vbCrLf & ex.Message)
+            releaseCAO()
+        End Try
+    End Sub
+
     Private Sub btnStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStop.Click
         Try
             releaseCAO()
@@ -59,7 +73,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub m_ctrlCamera_OnMessage(ByVal pICaoMess As CAOLib.CaoMessage)
+    Private Sub m_ctrlCamera_OnMessage(ByVal pICaoMess As CAOLib.CaoMessage) Handles m_ctrlCamera.OnMessage
         Try
             setPicture()
         Catch ex As Exception
@@ -69,6 +83,18 @@ Partial Public Class frmMain
             btnStart.Enabled = True
             btnStop.Enabled = False
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Removes the camera from the workspace; does nothing when it is not connected.
+    ''' </summary>
+    Private Sub releaseCAO()
+        If Not m_ctrlCamera Is Nothing Then
+            m_caoWS.Controllers.Remove(m_ctrlCamera.Index)
+            m_ctrlCamera = Nothing
+        End If
+        m_filePicture = Nothing
+        m_varThreshold = Nothing
     End Sub
 
     Private Sub setPicture()

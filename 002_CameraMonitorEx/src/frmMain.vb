@@ -47,6 +47,27 @@ Partial Public Class frmMain
         End Try
     End Sub
 
+    Private Sub btnStart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStart.Click
+        ' イベントの取得を開始する
+        Dim provInfo As ProviderInfo = ProviderInfo.GetInstance()
+        Try
+            ' プロバイダ設定の値で接続する
+            m_ctrlCamera = m_caoWS.AddController(provInfo.provName, provInfo.provID, provInfo.provMachine, provInfo.provParam)
+            m_filePicture = m_ctrlCamera.AddFile("Picture", "")
+            m_varThreshold = m_ctrlCamera.AddVariable("Threshold", "")
+            m_varThreshold.Value = barThreshold.Value
+
+            ' ボタンのコントロール
+            setButton(True)
+            logWrite("プロバイダに接続しました" & vbCrLf & "  " & provInfo.provID)
+        Catch ex As Exception
+            releaseCAO()
+            MessageBox.Show("プロバイダに接続できません" & vbCrLf & ex.Message, "警告", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            ' ログ出力
+            logWrite("プロバイダに接続できません")
+        End Try
+    End Sub
+
     Private Sub btnStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStop.Click
         ' イベントの取得を停止する
         Try
@@ -205,7 +226,7 @@ Partial Public Class frmMain
     ''' stays in the log even if the picture or the mail step throws; on failure watching stops and
     ''' the buttons are reset.
     ''' </summary>
-    Private Sub m_ctrlCamera_OnMessage(ByVal pICaoMess As CaoMessage)
+    Private Sub m_ctrlCamera_OnMessage(ByVal pICaoMess As CaoMessage) Handles m_ctrlCamera.OnMessage
         ' いずれかのカメラのイベントを検出した場合の処理
         '
         ' 引数：pICaoMess　ICaoMessageオブジェクト(発生したイベントに関する情報)
@@ -298,6 +319,16 @@ Partial Public Class frmMain
                 setButton(False)
             End If
         End If
+    End Sub
+
+    Private Sub releaseCAO()
+        ' プロバイダを開放する(接続していなければ何もしない)
+        If m_ctrlCamera Is Nothing = False Then
+            m_caoWS.Controllers.Remove(m_ctrlCamera.Index)
+            m_ctrlCamera = Nothing
+        End If
+        m_filePicture = Nothing
+        m_varThreshold = Nothing
     End Sub
 
     Private Sub logWrite(ByVal message As String)

@@ -15,7 +15,7 @@ Partial Public Class frmMain
         chkRightClick.Checked = mouseInfo(4)
     End Sub
 
-    Private Sub mouseCtrl_OnMessage(ByVal pICaoMess As CAOLib.CaoMessage)
+    Private Sub mouseCtrl_OnMessage(ByVal pICaoMess As CAOLib.CaoMessage) Handles mouseCtrl.OnMessage
         SetLocation(pICaoMess.Value)
     End Sub
 
@@ -31,6 +31,28 @@ Partial Public Class frmMain
         'Add any initialization after the InitializeComponent() call
         AddHandler MyBase.Load, AddressOf frmMain_Load
         AddHandler btnExit.Click, AddressOf btnExit_Click
+    End Sub
+
+    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Try
+            eng = New CaoEngine
+            caoWS = eng.Workspaces.Item(0)
+            mouseCtrl = caoWS.AddController("mouse", "CaoProv.Samples.Mouse", "", "")
+        Catch ex As Exception
+            MessageBox.Show("Cannot connect the mouse provider" & vbCrLf & ex.Message)
+        End Try
+    End Sub
+
+    Private Sub btnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Try
+            If Not mouseCtrl Is Nothing Then
+                caoWS.Controllers.Remove(mouseCtrl.Index)
+                mouseCtrl = Nothing
+            End If
+        Catch ex As Exception
+            MessageBox.Show("Cannot release the mouse provider" & vbCrLf & ex.Message)
+        End Try
+        Close()
     End Sub
 
     ''' <summary>
