@@ -1,0 +1,31 @@
+Imports MouseMonitor
+
+Public Class MouseMonitorTests
+    <Fact>
+    Public Sub LoadConnectsMouseAndEventsFillFields()
+        Cursor.Position = New Point(123, 45)
+        Using form As New frmMain
+            form.Show()
+            Assert.True(WaitFor(Function() form.txtX.Text = "123"))
+            Assert.Equal("45", form.txtY.Text)
+            Assert.Equal("0", form.txtZ.Text)
+            Assert.False(form.chkLeftClick.Checked)
+            Assert.False(form.chkRightClick.Checked)
+
+            Cursor.Position = New Point(200, 80)
+            Assert.True(WaitFor(Function() form.txtX.Text = "200" AndAlso form.txtY.Text = "80"))
+            form.btnExit.PerformClick()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ExitReleasesMouseAndCloses()
+        Dim form As New frmMain
+        form.Show()
+        Assert.True(WaitFor(Function() form.txtX.Text <> ""))
+        Assert.True(Connected(form, "caoWS"))
+        form.btnExit.PerformClick()
+        Assert.True(form.IsDisposed)
+        Assert.False(Connected(form, "caoWS"))
+    End Sub
+End Class
