@@ -24,7 +24,7 @@ Public Class CameraMonitorTests
             Assert.Empty(Answer(AddressOf form.btnStart.PerformClick))
             Assert.False(form.btnStart.Enabled)
             Assert.True(form.btnStop.Enabled)
-            Assert.True(Connected(form, "m_caoWS"))
+            Assert.True(Connected(Field(form, "m_caoWS")))
 
             Frame(dir, "white.png", 255)
             Assert.True(WaitFor(Function() form.pctBox.Image IsNot Nothing))
@@ -33,7 +33,7 @@ Public Class CameraMonitorTests
             form.btnStop.PerformClick()
             Assert.True(form.btnStart.Enabled)
             Assert.False(form.btnStop.Enabled)
-            Assert.False(Connected(form, "m_caoWS"))
+            Assert.False(Connected(Field(form, "m_caoWS")))
         End Using
     End Sub
 

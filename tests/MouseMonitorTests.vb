@@ -23,9 +23,9 @@ Public Class MouseMonitorTests
         Dim form As New frmMain
         form.Show()
         Assert.True(WaitFor(Function() form.txtX.Text <> ""))
-        Assert.True(Connected(form, "caoWS"))
+        Assert.True(Connected(Field(form, "caoWS")))
         form.btnExit.PerformClick()
         Assert.True(form.IsDisposed)
-        Assert.False(Connected(form, "caoWS"))
+        Assert.False(Connected(Field(form, "caoWS")))
     End Sub
 End Class

@@ -60,10 +60,16 @@ Friend Module Ui
     End Function
 
     ''' <summary>
-    ''' Whether the form's CAO workspace, the private field named, still holds a controller.
+    ''' A private field of the form, such as its CAO workspace.
     ''' </summary>
-    Function Connected(ByVal form As Form, ByVal workspace As String) As Boolean
-        Dim ws As CAOLib.CaoWorkspace = form.GetType().GetField(workspace, Hidden).GetValue(form)
+    Function Field(ByVal form As Form, ByVal name As String) As Object
+        Return form.GetType().GetField(name, Hidden).GetValue(form)
+    End Function
+
+    ''' <summary>
+    ''' Whether the workspace still holds a controller.
+    ''' </summary>
+    Function Connected(ByVal ws As CAOLib.CaoWorkspace) As Boolean
         Try
             ws.Controllers.Item(0)
             Return True
