@@ -1,21 +1,15 @@
 Imports CameraMonitorEx
 
 Public Class CameraMonitorExTests
-    Private Shared Function Opened() As frmMain
-        Dim form As New frmMain
-        form.Show()
-        Return form
-    End Function
-
     Private Shared Function Started() As frmMain
-        Dim form As frmMain = Opened()
+        Dim form As frmMain = Opened(Of frmMain)()
         form.btnStart.PerformClick()
         Return form
     End Function
 
     <Fact>
     Public Sub LoadLogsEngine()
-        Using form As frmMain = Opened()
+        Using form As frmMain = Opened(Of frmMain)()
             Assert.Contains("CAOエンジンを生成しました", form.txtLog.Text)
             Assert.True(form.btnStart.Enabled)
             Assert.False(form.btnStop.Enabled)
@@ -26,7 +20,7 @@ Public Class CameraMonitorExTests
     Public Sub StartConnectsWithStoredProviderOrWarns()
         NewCamera()
         Dim info As ProviderInfo = ProviderInfo.GetInstance()
-        Using form As frmMain = Opened()
+        Using form As frmMain = Opened(Of frmMain)()
             info.provID = "CaoProv.Unknown"
             Dim texts As List(Of String) = Answer(AddressOf form.btnStart.PerformClick)
             info.provID = "CaoProv.Samples.Camera"
@@ -82,7 +76,7 @@ Public Class CameraMonitorExTests
     <Fact>
     Public Sub ClearEmptiesLog()
         NewCamera()
-        Using form As frmMain = Opened()
+        Using form As frmMain = Opened(Of frmMain)()
             form.btnClear.PerformClick()
             Assert.Equal("", form.txtLog.Text)
             form.btnStart.PerformClick()
@@ -112,7 +106,7 @@ Public Class CameraMonitorExTests
     <Fact>
     Public Sub SaveLogWritesTextOrWarns()
         Dim dir As String = NewCamera()
-        Using form As frmMain = Opened()
+        Using form As frmMain = Opened(Of frmMain)()
             Dim file As String = Path.Combine(dir, "log.txt")
             Assert.Equal({"拡張子はtxtにしてください"}, Answer(AddressOf form.menuLogSave.PerformClick, SaveAs(Path.Combine(dir, "log.doc"))))
             Assert.Empty(Answer(AddressOf form.menuLogSave.PerformClick, SaveAs(file)))
@@ -138,7 +132,7 @@ Public Class CameraMonitorExTests
     Public Sub ProviderDialogStoresOnOkAndDiscardsOnCancel()
         Dim info As ProviderInfo = ProviderInfo.GetInstance()
         Dim shown As String = Nothing
-        Using form As frmMain = Opened()
+        Using form As frmMain = Opened(Of frmMain)()
             Answer(AddressOf form.menuProviderSetting.PerformClick,
                    Sub(f)
                        Dim dlg As frmProviderSetting = f
@@ -166,7 +160,7 @@ Public Class CameraMonitorExTests
     Public Sub MailDialogEnablesFieldsAndStoresOnOk()
         Dim mailer As MailSender = MailSender.GetInstance()
         Dim enabled As New List(Of Boolean)
-        Using form As frmMain = Opened()
+        Using form As frmMain = Opened(Of frmMain)()
             Answer(AddressOf form.menuMailSetting.PerformClick,
                    Sub(f)
                        Dim dlg As frmMailSetting = f
@@ -193,7 +187,7 @@ Public Class CameraMonitorExTests
 
     <Fact>
     Public Sub VersionShowsBox()
-        Using form As frmMain = Opened()
+        Using form As frmMain = Opened(Of frmMain)()
             Assert.StartsWith("遠隔監視システム Version 1.0.0", Assert.Single(Answer(AddressOf form.menuVersion.PerformClick)))
         End Using
     End Sub
@@ -222,7 +216,7 @@ Public Class CameraMonitorExTests
                     End Function)
             mailer.SMTPServer = "localhost"
             mailer.sendFlag = True
-            Using form As frmMain = Opened()
+            Using form As frmMain = Opened(Of frmMain)()
                 For Each attach As Boolean In {True, False}
                     mailer.attachFlag = attach
                     form.btnStart.PerformClick()

@@ -3,15 +3,9 @@ Imports CameraMonitor
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Class CameraMonitorTests
-    Private Shared Function Opened() As frmMain
-        Dim form As New frmMain
-        form.Show()
-        Return form
-    End Function
-
     <Fact>
     Public Sub LoadCreatesEngineWithStartEnabled()
-        Using form As frmMain = Opened()
+        Using form As frmMain = Opened(Of frmMain)()
             Assert.True(form.btnStart.Enabled)
             Assert.False(form.btnStop.Enabled)
         End Using
@@ -20,7 +14,7 @@ Public Class CameraMonitorTests
     <Fact>
     Public Sub StartShowsEachDifferentFrameAndStopReleases()
         Dim dir As String = NewCamera()
-        Using form As frmMain = Opened()
+        Using form As frmMain = Opened(Of frmMain)()
             Assert.Empty(Answer(AddressOf form.btnStart.PerformClick))
             Assert.False(form.btnStart.Enabled)
             Assert.True(form.btnStop.Enabled)
@@ -40,7 +34,7 @@ Public Class CameraMonitorTests
     <Fact>
     Public Sub SliderSetsWhatCountsAsDifferent()
         Dim dir As String = NewCamera()
-        Using form As frmMain = Opened()
+        Using form As frmMain = Opened(Of frmMain)()
             form.barThreshold.Value = 30
             Assert.Empty(Answer(Sub() Raise(form.barThreshold, "OnScroll")))
             form.btnStart.PerformClick()
@@ -60,7 +54,7 @@ Public Class CameraMonitorTests
     <Fact>
     Public Sub StartWithoutCameraFolderShowsMessage()
         Environment.SetEnvironmentVariable("CAO_CAMERA_DIR", "/nonexistent")
-        Using form As frmMain = Opened()
+        Using form As frmMain = Opened(Of frmMain)()
             Dim texts As List(Of String) = Answer(AddressOf form.btnStart.PerformClick)
             Assert.StartsWith("プロバイダに接続できません", Assert.Single(texts))
             Assert.True(form.btnStart.Enabled)

@@ -4,8 +4,7 @@ Public Class MouseMonitorTests
     <Fact>
     Public Sub LoadConnectsMouseAndEventsFillFields()
         Cursor.Position = New Point(123, 45)
-        Using form As New frmMain
-            form.Show()
+        Using form As frmMain = Opened(Of frmMain)()
             Assert.True(WaitFor(Function() form.txtX.Text = "123"))
             Assert.Equal("45", form.txtY.Text)
             Assert.Equal("0", form.txtZ.Text)
@@ -20,8 +19,7 @@ Public Class MouseMonitorTests
 
     <Fact>
     Public Sub ExitReleasesMouseAndCloses()
-        Dim form As New frmMain
-        form.Show()
+        Dim form As frmMain = Opened(Of frmMain)()
         Assert.True(WaitFor(Function() form.txtX.Text <> ""))
         Assert.True(Connected(Field(form, "caoWS")))
         form.btnExit.PerformClick()

@@ -9,6 +9,15 @@ Friend Module Ui
     Private s_frames As Integer
 
     ''' <summary>
+    ''' A new window of the program, shown as at its start.
+    ''' </summary>
+    Function Opened(Of T As {Form, New})() As T
+        Dim form As New T
+        form.Show()
+        Return form
+    End Function
+
+    ''' <summary>
     ''' Pumps messages until the condition holds; False when the time runs out first.
     ''' </summary>
     Function WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal ms As Integer = 5000) As Boolean

@@ -110,11 +110,7 @@ Public MustInherit Class CaoController
     ''' <summary>
     ''' What the device's files read.
     ''' </summary>
-    Friend Overridable ReadOnly Property FileValue() As Object
-        Get
-            Return Nothing
-        End Get
-    End Property
+    Friend FileValue As Object
 
     ''' <summary>
     ''' Reads the device; returns the value of a new event, or Nothing when there is none.
@@ -186,7 +182,6 @@ Friend Class CaoCamera
     Private ReadOnly m_dir As String
     Private m_stamp As String
     Private m_grid As Integer()
-    Private m_frame As Byte()
 
     Friend Sub New(ByVal owner As CaoCollection(Of CaoController))
         MyBase.New(owner, 500)
@@ -196,12 +191,6 @@ Friend Class CaoCamera
         End If
         Poll()
     End Sub
-
-    Friend Overrides ReadOnly Property FileValue() As Object
-        Get
-            Return m_frame
-        End Get
-    End Property
 
     Protected Overrides Function Poll() As Object
         Dim newest As FileInfo = Nothing
@@ -230,7 +219,7 @@ Friend Class CaoCamera
 
         Dim last As Integer() = m_grid
         m_grid = grid
-        m_frame = bmp.ToArray()
+        FileValue = bmp.ToArray()
         If last Is Nothing Then Return Nothing
         Dim sum As Double = 0
         For i As Integer = 0 To grid.Length - 1
