@@ -117,7 +117,7 @@ Partial Public Class frmMain
                 ' 入力された文字列をチェック
                 ' 画像ファイルの保存は反応速度が速いので低レイヤで処理する
                 If System.IO.Path.GetExtension(dlgSavePicture.FileName) = ".bmp" Then
-                    Dim filePicture As FileStream = New FileStream(dlgSavePicture.FileName, FileMode.OpenOrCreate)
+                    Dim filePicture As FileStream = New FileStream(dlgSavePicture.FileName, FileMode.Create)
                     Dim bw As BinaryWriter = New BinaryWriter(filePicture)
                     ' 画像をビットストリームに保存
                     If m_bArray Is Nothing = False Then
