@@ -287,18 +287,21 @@ Partial Public Class frmMain
                 ' 画像を添付するオプションの状態によって送信方法を変更
                 If mSender.attachFlag Then
                     ' 添付
-                    Dim f As String = Path.GetTempFileName()
+                    Dim t As String = Path.GetTempFileName()
                     ' The attachment gets a .bmp extension so it opens as a bitmap.
-                    f = System.IO.Path.ChangeExtension(f, "bmp")
+                    Dim f As String = System.IO.Path.ChangeExtension(t, "bmp")
                     Dim fileTemp As FileStream = New FileStream(f, FileMode.OpenOrCreate)
                     Dim bw As BinaryWriter = New BinaryWriter(fileTemp)
                     bw.Write(m_bArray)
                     bw.Close()
 
-                    mSender.send("異常発生", message & "に異変が生じました", f)
-
-                    ' Reached only after send returns without an error.
-                    File.Delete(f)
+                    Try
+                        mSender.send("異常発生", message & "に異変が生じました", f)
+                    Finally
+                        ' Both temporary files go, whether the send succeeds or fails.
+                        File.Delete(f)
+                        File.Delete(t)
+                    End Try
                 Else
                     ' 非添付
                     mSender.send("異常発生", message & "に異変が生じました")
