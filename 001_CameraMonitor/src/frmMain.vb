@@ -103,7 +103,9 @@ Partial Public Class frmMain
             ' The stream stays open because an image made by Image.FromStream needs its stream for
             ' as long as the image is used.
             Dim stm As New MemoryStream(m_bArray)
+            Dim oldImage As Image = pctBox.Image
             pctBox.Image = Image.FromStream(stm)
+            If Not oldImage Is Nothing Then oldImage.Dispose()
         Catch ex As Exception
             Throw ex
         End Try

@@ -358,7 +358,10 @@ Partial Public Class frmMain
             ' メモリストリームに格納
             Dim ms As MemoryStream = New MemoryStream(m_bArray)
             ' ピクチャボックスにセット
+            Dim oldImage As Image = pctBox.Image
             pctBox.Image = Image.FromStream(ms)
+            ' 前の画像を解放
+            If oldImage Is Nothing = False Then oldImage.Dispose()
         Catch ex As Exception
             ' Rethrown so the caller's handler can stop watching.
             Throw ex
