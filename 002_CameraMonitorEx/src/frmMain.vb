@@ -208,12 +208,14 @@ Partial Public Class frmMain
         ' メール設定フォームを開く
         Dim frm As New frmMailSetting
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub menuProviderSetting_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuProviderSetting.Click
         ' プロバイダ設定フォームを開く
         Dim frm As New frmProviderSetting
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub menuVersion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuVersion.Click
